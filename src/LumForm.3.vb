@@ -63,7 +63,7 @@ Partial Public Class LumForm
         llf = Val(TbLlf.Text.Replace(",", "."))
         reflCoef = Val(TbReflCoef.Text.Replace(",", "."))
         arquivo = My.Application.Info.DirectoryPath & "\IES\" & DgLumResult.CurrentRow.Cells.Item(0).Value & ".ies"
-        Obj = New IES(arquivo)
+        Obj = New IES(arquivo, 0, 0)
         Dim Intensidade = Obj.CalcIntensidade()
 
         ''grava os valores no arquivo inserirPerfil.cfg

@@ -416,4 +416,12 @@ Partial Public Class LumForm
 
     End Sub
 
+    ' Emedio, Emin and Emax of a layout of qtEsp rows by qtCom columns in the room compr x larg,
+    ' mounted at pd - hCol - alt above the work plane.
+    Private Function CalcIluminancias(arquivo As String, pd As Double, hCol As Double, qtEsp As Integer, qtCom As Integer, libEsp As Double, pdEficiencia As Double, compr As Double, larg As Double, alt As Double) As List(Of Double)
+        Dim ilum As New Iluminancia(compr, larg, pd - hCol - alt, qtEsp, qtCom, arquivo, libEsp * pdEficiencia, False)
+        ilum.CalcE()
+        Return New List(Of Double) From {ilum.Emedio, ilum.Emin, ilum.Emax}
+    End Function
+
 End Class
