@@ -324,12 +324,15 @@ Public Class IES
                                 I = lj2(j)           'atribuição do valor de lj2 de acordo com o plano angular de j à variável I
                                 teste = False          'atribuição do valor boolean False para a variável teste
                             End If 'fim do bloco
-                        ' An angle beyond the last listed angle takes the last intensity. Select
-                        ' Case tests Case 0 first, so with a single angle only that branch runs.
+                        ' An angle at or beyond the last listed angle takes the last intensity,
+                        ' and one between the last two angles is interpolated. Select Case tests
+                        ' Case 0 first, so with a single angle only that branch runs.
                         Case li1.Count - 1             'caso j for igual à contagem de itens de li1 -1 executar os seguintes comandos
-                            If _AnguloLongitudinal > li1(j) Then 'se o angulo longitudinal for maior que o plano angular longitudinal executar os comandos abaixo
+                            If _AnguloLongitudinal >= li1(j) Then 'se o angulo longitudinal for maior ou igual ao plano angular longitudinal executar os comandos abaixo
                                 I = lj2(j)             'atribuição do valor de lj2 de acordo com o plano angular de j à variável I
                                 teste = False          'atribuição do valor boolean False para a variável teste
+                            ElseIf _AnguloLongitudinal > li1(j - 1) Then 'senão, se o angulo longitudinal estiver entre os dois últimos planos angulares
+                                I = lj2(j - 1) + (lj2(j) - lj2(j - 1)) * (_AnguloLongitudinal - li1(j - 1)) / (li1(j) - li1(j - 1)) 'atribuição do valor de lj2 interpolado entre os dois últimos planos angulares à variável I
                             End If 'fim do bloco
                         Case Else                      'para os demais casos executar os seguintes comandos
                             If _AnguloLongitudinal = li1(j) Then 'se o angulo longitudinal for igual ao plano angular longitudinal executar os comandos abaixo
