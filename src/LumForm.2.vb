@@ -3,7 +3,7 @@ Imports System.Drawing.Imaging
 Partial Public Class LumForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click, Button1.Click
         ' Index 0 is set empty, and lines from the file go into 1 to 1000.
         Dim x(1000) As String 'Ler Todos os arquivos já inseridos
         Dim y(1000) As String

@@ -79,7 +79,7 @@ Partial Public Class LumForm
             Button1.Enabled = True
         End If
 
-        strFileName = My.Application.Info.DirectoryPath & "\curvas\" & strCurva
+        strFileName = IO.Path.Combine(My.Application.Info.DirectoryPath, "curvas", strCurva)
 
         ' Every option control except the IP ones is disabled first, so options from the
         ' previously selected row do not carry over.
@@ -186,7 +186,7 @@ Partial Public Class LumForm
     End Sub
 
 
-    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles BtCalcQt.Click
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles BtCalcQt.Click, Button4.Click
         LbEm.Text = "Aguarde..."
 
         Dim objIes As IES

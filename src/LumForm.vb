@@ -48,6 +48,44 @@ Partial Public Class LumForm
         InitializeComponent()
     End Sub
 
+    Private Sub LumForm_Load(sender As Object, e As EventArgs) Handles Me.Load
+        con.ConnectionString = New Conexao().conn.ConnectionString
+        con.Open()
+        Button5_Click(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' Lists the rows of LUMINACAD that match the filters; an empty filter matches every row.
+    ''' </summary>
+    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
+        sqlinst = "SELECT * FROM LUMINACAD WHERE (NOME LIKE @nome OR DESCRICAO LIKE @descricao) AND APLICACAO LIKE @aplicacao AND INSTALACAO LIKE @instalacao AND OPTICA LIKE @optica"
+        If ChbLinear.Checked Then
+            sqlinst = sqlinst & " AND TIPO = 'LINEAR'"
+        End If
+        myCommand = New SqlCeCommand(sqlinst, con)
+        myCommand.Parameters.AddWithValue("@nome", "%" & TbFiltro.Text & "%")
+        myCommand.Parameters.AddWithValue("@descricao", "%" & TbFiltro.Text & "%")
+        myCommand.Parameters.AddWithValue("@aplicacao", "%" & CbApli.Text & "%")
+        myCommand.Parameters.AddWithValue("@instalacao", "%" & CbInst.Text & "%")
+        myCommand.Parameters.AddWithValue("@optica", "%" & CbOpt.Text & "%")
+        adapter = New SqlCeDataAdapter(myCommand)
+        dt = New DataTable
+        adapter.Fill(dt)
+        DgLumResult.DataSource = dt
+    End Sub
+
+    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
+        Dim fs As Object, f1 As Object
+        fs = CreateObject("Scripting.FileSystemObject")
+        f1 = fs.CreateTextFile(My.Application.Info.DirectoryPath & "\cancel.cfg", True)
+        f1.WriteLine("1")
+        f1.Close()
+        f1 = fs.CreateTextFile(My.Application.Info.DirectoryPath & "\pause.cfg", True)
+        f1.WriteLine("1")
+        f1.Close()
+        Close()
+    End Sub
+
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
