@@ -57,7 +57,7 @@ Public Class IES
     End Property
     ''' <summary>
     ''' Only stores the path and the angles; the file is not touched here, so a missing or
-    ''' unreadable file shows up later as a result of 0 from CalcIntensidade.
+    ''' unreadable file shows up later as an exception from CalcIntensidade.
     ''' </summary>
     Public Sub New(ByRef arquivo As String, _
                    ByRef anguloLongitudinal As Double, _
@@ -71,6 +71,7 @@ Public Class IES
         Dim F As Double                            'declaração da variável F (double)
         Dim L As Double                            'declaração da variável L (double)
         Dim C As Double                            'declaração da variável C (double)
+        Dim M As Double                            'declaração da variável M (double)
         Dim Di As Integer                          'declaração da variável Di (integer)
         Dim Dj As Integer                          'declaração da variável Dj (integer)
         Dim j As Integer                            'declaração da variável J (integer)
@@ -114,26 +115,27 @@ Public Class IES
             End Using                               'fim do bloco using
             'Leitura 2ª linha
             Dim lk As String                       'declaração da variável lk (tipo string)
-            ' Fields on this line are taken by position, so it must not begin with whitespace. A
-            ' leading space becomes an empty first field and shifts every index by one.
+            ' Fields on this line are taken by position; empty fields, left by leading spaces or
+            ' long runs of spaces, are dropped by the Split.
             lk = l3(linhatilt + 1)                 'atribuição do conteúdo da variável lk com a linha tilt +1 do arquivo ies
             ' Longer runs are replaced first so that a gap of two to four spaces becomes a single
-            ' tab. A gap of five or more spaces still yields two tabs and therefore an empty
-            ' field, which Val reads as 0.
+            ' tab. A gap of five or more spaces yields two tabs, whose empty field the Split drops.
             lk = lk.Replace("    ", chr(9))          'substituição dos 4 espaços por um caracter de tabulação na string dentro da variável lk
             lk = lk.Replace("   ", chr(9))           'substituição dos 3 espaços por um caracter de tabulação na string dentro da variável lk
             lk = lk.Replace("  ", chr(9))            'substituição dos 2 espaços por um caracter de tabulação na string dentro da variável lk
             lk = lk.Replace(" ", chr(9))           'substituição de espaços simples por um caracter de tabulação na string dentro da variável lk
             ' Val accepts only a period as decimal separator, whatever the culture, hence the
             ' comma replacement: "1,5" becomes 1.5 instead of 1.
-            C = Val(lk.Split(chr(9))(1).Replace(",", ".")) 'atribuição do valor do fluxo luminoso
+            C = Val(lk.Split({chr(9)}, StringSplitOptions.RemoveEmptyEntries)(1).Replace(",", ".")) 'atribuição do valor do fluxo luminoso
+            M = Val(lk.Split({chr(9)}, StringSplitOptions.RemoveEmptyEntries)(2).Replace(",", ".")) 'atribuição do valor do multiplicador de candela
             ' Di and Dj give the number of values expected in the angle and intensity lists below;
             ' they decide whether continuation lines are read.
-            Di = Val(lk.Split(chr(9))(3))          'atribuição do valor inicial DI
-            Dj = Val(lk.Split(chr(9))(4))          'atribuição do valor inicial DJ
-            ' Fields 7 and 8 are stored as _Comprimento and _Largura respectively.
-            L = Val(lk.Split(chr(9))(7).Replace(",", ".")) 'atribuição do valor L
-            F = Val(lk.Split(chr(9))(8).Replace(",", ".")) 'atribuição do valor F
+            Di = Val(lk.Split({chr(9)}, StringSplitOptions.RemoveEmptyEntries)(3))          'atribuição do valor inicial DI
+            Dj = Val(lk.Split({chr(9)}, StringSplitOptions.RemoveEmptyEntries)(4))          'atribuição do valor inicial DJ
+            ' Field 7 is the width, stored as _Largura, and field 8 the length, stored as
+            ' _Comprimento.
+            L = Val(lk.Split({chr(9)}, StringSplitOptions.RemoveEmptyEntries)(8).Replace(",", ".")) 'atribuição do valor L
+            F = Val(lk.Split({chr(9)}, StringSplitOptions.RemoveEmptyEntries)(7).Replace(",", ".")) 'atribuição do valor F
             _FluxoLuminoso = C                     'atribuição do valor C ao campo _FluxoLuminoso
             _Comprimento = L                       'atribuição do valor L ao campo _Comprimento
             _Largura = F                           'atribuição do valor F ao campo _Largura
@@ -145,9 +147,8 @@ Public Class IES
             lj = lj.Replace("  ", chr(9))            'substituição dos 2 espaços por um caracter de tabulação na string dentro da variável lj
             lj = lj.Replace(" ", chr(9))             'substituição de espaços simples por um caracter de tabulação na string dentro da variável lj
             Lin = 0                                'atribuição de zero à variável lin
-            ' Unlike the later lists, a trailing tab is not stripped here, so a trailing space on
-            ' this line adds an extra 0 to li1.
-            For Each Item As String In lj.Split(chr(9)) 'laço de comando para cada item na string lj separando a partir de tabulação execute os comandos abaixo:
+            ' Leading and trailing spaces on this line leave empty fields, which the Split drops.
+            For Each Item As String In lj.Split({chr(9)}, StringSplitOptions.RemoveEmptyEntries) 'laço de comando para cada item na string lj separando a partir de tabulação execute os comandos abaixo:
                 li1.Add(Val(Item.Replace(",", ".")))       'adição do item à lista li1
                 Lin = Lin + 1                      'incremento de unidade na variável lin
             Next                                   'parada da execução do bloco
@@ -160,7 +161,7 @@ Public Class IES
             ' lines are read as the next list.
             If li1.Count < Di Then                 'se a quantidade de itens de li1 for menor que di execute os comandos abaixo
                 lj = l3(linhatilt + ql)            'atribuição do conteúdo do arquivo à variável lj
-                ' Throws on an empty line, which ends in the Catch with a result of 0.
+                ' Throws on an empty line, and the Catch passes the exception on.
                 If lj.Substring(0, 1) = Chr(32) Then 'se o primeiro caracter da string lj for = a "Chr(32)" executar o comando abaixo
                     lj = lj.Substring(1)           'substituição do valor de lj pelo valor atual (sem o primeiro caracter)
                 End If
@@ -169,7 +170,7 @@ Public Class IES
                 lj = lj.Replace("  ", chr(9))       'substituição de dois espaços na string na lj por tabulação
                 lj = lj.Replace(" ", chr(9))       'substituição de um espaço na string na lj por tabulação
                 Lin = 0                            'atribuição de zero á variável lin
-                For Each Item As String In lj.Split(chr(9)) 'laço de comando para cada item na string lj separando a partir de tabulação execute os comandos abaixo:
+                For Each Item As String In lj.Split({chr(9)}, StringSplitOptions.RemoveEmptyEntries) 'laço de comando para cada item na string lj separando a partir de tabulação execute os comandos abaixo:
                     li1.Add(Val(Item.Replace(",", "."))) 'adição do item à lista li1
                     Lin = Lin + 1                  'incremento de unidade na variável lin
                 Next                               'parada da execução do comando for each
@@ -185,7 +186,7 @@ Public Class IES
                 lj = lj.Replace("  ", chr(9))       'substituição de dois espaços na string na lj por tabulação
                 lj = lj.Replace(" ", chr(9))       'substituição de um espaço na string na lj por tabulação
                 Lin = 0                            'atribuição de zero á variável lin
-                For Each Item As String In lj.Split(chr(9)) 'laço de comando para cada item na string lj separando a partir de tabulação execute os comandos abaixo:
+                For Each Item As String In lj.Split({chr(9)}, StringSplitOptions.RemoveEmptyEntries) 'laço de comando para cada item na string lj separando a partir de tabulação execute os comandos abaixo:
                     li1.Add(Val(Item.Replace(",", "."))) 'adição do item à lista li1
                     Lin = Lin + 1                  'incremento de unidade na variável lin
                 Next                               'parada da execução do comando for each
@@ -203,12 +204,12 @@ Public Class IES
             lj = lj.Replace("  ", chr(9))           'substituição de dois espaços na string na lj por tabulação
             lj = lj.Replace(" ", chr(9))           'substituição de um espaço na string na lj por tabulação
             ' Removes the empty last field that a trailing space would otherwise produce; on an
-            ' empty line Substring(-1) throws and ends in the Catch.
+            ' empty line Substring(-1) throws, and the Catch passes the exception on.
             If lj.Substring(lj.Length - 1) = chr(9) Then 'se o último caracter da string lj for = a "Chr(9)" executar o comando abaixo
                 lj = lj.Substring(0, lj.Length - 1) 'substituição do conteúdo de lj pelo conteúdo atual sem o último caracter
             End If 'fim do bloco
             Lin = 0                                'atribuição de zero à variável lin
-            For Each Item As String In lj.Split(chr(9)) 'laço de comando para cada item na string lj separando a partir de tabulação execute os comandos abaixo:
+            For Each Item As String In lj.Split({chr(9)}, StringSplitOptions.RemoveEmptyEntries) 'laço de comando para cada item na string lj separando a partir de tabulação execute os comandos abaixo:
                 lj1.Add(Val(Item.Replace(",", "."))) 'adição do item à lista lj1
                 Lin = Lin + 1                      'incremento de unidade na variável lin
             Next                                   'parada da execução do comando for each
@@ -226,7 +227,7 @@ Public Class IES
                     lj = lj.Substring(0, lj.Length - 1) 'substituição do conteúdo de lj pelo conteúdo atual sem o último caracter
                 End If 'fim do bloco
                 Lin = 0                                'atribuição de zero à variável lin
-                For Each Item As String In lj.Split(chr(9)) 'laço de comando para cada item na string lj separando a partir de tabulação execute os comandos abaixo:
+                For Each Item As String In lj.Split({chr(9)}, StringSplitOptions.RemoveEmptyEntries) 'laço de comando para cada item na string lj separando a partir de tabulação execute os comandos abaixo:
                     lj1.Add(Val(Item.Replace(",", "."))) 'adição do item à lista lj1
                     Lin = Lin + 1                      'incremento de unidade na variável lin
                 Next                                   'parada da execução do comando for each
@@ -245,7 +246,7 @@ Public Class IES
                     lj = lj.Substring(0, lj.Length - 1) 'substituição do conteúdo de lj pelo conteúdo atual sem o último caracter
                 End If 'fim do bloco
                 Lin = 0                            'atribuição de zero à variável lin
-                For Each Item As String In lj.Split(chr(9)) 'laço de comando para cada item na string lj separando a partir de tabulação execute os comandos abaixo:
+                For Each Item As String In lj.Split({chr(9)}, StringSplitOptions.RemoveEmptyEntries) 'laço de comando para cada item na string lj separando a partir de tabulação execute os comandos abaixo:
                     lj1.Add(Val(Item.Replace(",", "."))) 'adição do item à lista lj1
                     Lin = Lin + 1                  'incremento de unidade na variável lin
                 Next                           'parada da execução do comando for each
@@ -266,7 +267,7 @@ Public Class IES
                 lj = lj.Substring(0, lj.Length - 1) 'substituição do conteúdo de lj pelo conteúdo atual sem o último caracter
             End If 'fim do bloco
             Lin = 0                                'atribuição de zero à variável lin
-            For Each Item As String In lj.Split(chr(9)) 'laço de comando para cada item na string lj separando a partir de tabulação execute os comandos abaixo:
+            For Each Item As String In lj.Split({chr(9)}, StringSplitOptions.RemoveEmptyEntries) 'laço de comando para cada item na string lj separando a partir de tabulação execute os comandos abaixo:
                 lj2.Add(Val(Item.Replace(",", "."))) 'adição do item à lista lj2
                 Lin = Lin + 1                      'incremento de unidade na variável lin
             Next                                   'parada da execução do comando for each
@@ -284,7 +285,7 @@ Public Class IES
                     lj = lj.Substring(0, lj.Length - 1) 'substituição do conteúdo de lj pelo conteúdo atual sem o último caracter
                 End If 'fim do bloco
                 Lin = 0                            'atribuição de zero à variável lin
-                For Each Item As String In lj.Split(chr(9)) 'laço de comando para cada item na string lj separando a partir de tabulação execute os comandos abaixo:
+                For Each Item As String In lj.Split({chr(9)}, StringSplitOptions.RemoveEmptyEntries) 'laço de comando para cada item na string lj separando a partir de tabulação execute os comandos abaixo:
                     lj2.Add(Val(Item.Replace(",", "."))) 'adição do item à lista lj2
                     Lin = Lin + 1                  'incremento de unidade na variável lin
                 Next                               'parada da execução do comando for each
@@ -305,7 +306,7 @@ Public Class IES
                     lj = lj.Substring(0, lj.Length - 1) 'substituição do conteúdo de lj pelo conteúdo atual sem o último caracter
                 End If 'fim do bloco
                 Lin = 0                            'atribuição de zero à variável lin
-                For Each Item As String In lj.Split(chr(9)) 'laço de comando para cada item na string lj separando a partir de tabulação execute os comandos abaixo:
+                For Each Item As String In lj.Split({chr(9)}, StringSplitOptions.RemoveEmptyEntries) 'laço de comando para cada item na string lj separando a partir de tabulação execute os comandos abaixo:
                     lj2.Add(Val(Item.Replace(",", "."))) 'adição do item à lista lj2
                     Lin = Lin + 1                  'incremento de unidade na variável lin
                 Next                               'parada da execução do comando for each
@@ -358,8 +359,11 @@ Public Class IES
                     End Select                         'fim da determinação de casos da variável j
                 End If 'fim do bloco
             Next 'fim do bloco
+            I = I * M                              'aplicação do multiplicador de candela à intensidade
         Catch 'início das linhas que serão executadas se existir algum erro no bloco
+            Throw                                  'repasse do erro a quem chamou o método
         End Try 'parada da execução desse bloco quando executado
+        _Intensidade = I                           'atribuição do valor da intensidade ao campo _Intensidade
         Return I                                   'função que retorna o valor da intensidade
     End Function 'indicação de conclusão da declaração desse método
 End Class

@@ -9,7 +9,7 @@ Public Class UF
     Private _FatorUtilizacao As Double, _FluxoLuminoso As Double, _Kr As Double
     Private _RefletanciaTeto As Double, _RefletanciaParede As Double, _RefletanciaPiso As Double, _Arquivo As String
 
-    Public ReadOnly Property Arquivo As Double
+    Public ReadOnly Property Arquivo As String
         Get
             Arquivo = _Arquivo
         End Get
@@ -261,14 +261,14 @@ Public Class UF
             linhaAltRef = carregaArquivo.Item(11)
             ' Longer runs are replaced first so that each run of up to four spaces becomes a
             ' single tab. For example, "5   100" becomes "5<tab>100". A run of five or more spaces
-            ' still leaves an empty field.
+            ' leaves an empty field, which the Split drops.
             linhaAltRef = linhaAltRef.Replace("    ", vbTab)
             linhaAltRef = linhaAltRef.Replace("   ", vbTab)
             linhaAltRef = linhaAltRef.Replace("  ", vbTab)
             linhaAltRef = linhaAltRef.Replace(" ", vbTab)
             ' Val reads only a period as the decimal point and stops at the first character it
             ' cannot parse. That is why commas are turned into periods first.
-            altRef = Val(linhaAltRef.Split(vbTab)(1).Replace(",", "."))
+            altRef = Val(linhaAltRef.Split({vbTab}, StringSplitOptions.RemoveEmptyEntries)(1).Replace(",", "."))
             'BUSCA EM QUAL CELULA SE ALTURAS DISPONIVEIS PARA LUMINARIA
 
 
@@ -281,10 +281,9 @@ Public Class UF
 
             kk = 0
 
-            For Each item In linhaAltRef.Split(vbTab)
-                ' Val gives 0 for an empty field, so a leading or doubled space adds a 0 height.
-                ' Heights and fluxes are then matched by position, so both lines must keep the
-                ' same field order.
+            For Each item In linhaAltRef.Split({vbTab}, StringSplitOptions.RemoveEmptyEntries)
+                ' Heights and fluxes are matched by position, so both lines must keep the same
+                ' field order.
                 listaAltRef.Add(Val(item.Replace(",", ".")))
                 kk = kk + 1
             Next
@@ -299,7 +298,7 @@ Public Class UF
 
             kk = 0
 
-            For Each item In linhaFluxo.Split(vbTab)
+            For Each item In linhaFluxo.Split({vbTab}, StringSplitOptions.RemoveEmptyEntries)
                 listaFluxoRef.Add(Val(item.Replace(",", ".")))
                 kk = kk + 1
             Next
@@ -376,13 +375,12 @@ Public Class UF
                 End If
             Next
         Catch
-
+            Throw
         End Try
 
 
-        ' Execution reaches this line even if the file could not be opened or had too few lines.
-        ' The Catch keeps whatever altRef and the sums held at that point. Double division by a
-        ' zero altRef gives Infinity or NaN, not an exception.
+        ' A file that could not be opened or had too few lines ends in the Catch, which passes the
+        ' exception on. Double division by a zero altRef gives Infinity or NaN, not an exception.
         cp = d / altRef
         ' When d is not zero, this reduces to 1000 / altRef. With altRef = 1000, cmp is 1 and area
         ' equals d / 1000.

@@ -35,9 +35,18 @@ Public Class CalculoTests
         Assert.Equal(166.667, Intensidade(ies, 80), 3)
     End Sub
 
+    ' A candela multiplier of 2, fields five or more spaces apart and a vertical-angle line with
+    ' spaces at both ends: the intensities of IesTeste, doubled.
     <Fact>
-    Public Sub IntensidadeDeArquivoInexistenteEZero()
-        Assert.Equal(0, New IES(arquivo & ".nao", 10, 0).CalcIntensidade())
+    Public Sub IntensidadeComMultiplicadorEEspacos()
+        Dim ies = String.Join(vbLf, "IESNA:LM-63-1995", "TILT=NONE", "1     1000     2 4 1 1 2 0.6 1.2 0", "1 1 100", " 0 30     60 90 ", "0", "1000      800 400 100")
+        Assert.Equal(1800, Intensidade(ies, 15), 6)
+        Assert.Equal(200, Intensidade(ies, 95), 6)
+    End Sub
+
+    <Fact>
+    Public Sub IntensidadeDeArquivoInexistenteLancaErro()
+        Assert.Throws(Of FileNotFoundException)(Function() New IES(arquivo & ".nao", 10, 0).CalcIntensidade())
     End Sub
 
     ' One luminaire in the middle of a 2 x 1 room, 2 above the points (0.5; 0.5) and (1.5; 0.5):
@@ -58,12 +67,16 @@ Public Class CalculoTests
     ' 100 cd at 5, 15 ... 85 degrees and 1000 lm give the zone sums 146.9, 314, 519.1 and 628.2;
     ' Kr 1 takes psi 636, 121, 88, -15, a2 0.274 and a3 1.067, so
     ' w = (146.9 * 636 + 314 * 121 + 519.1 * 88 - 628.2 * 15) / 10^6 = 0.16768 and
-    ' UF = 0.16768 * 1.067 + (0.6282 - 0.16768) * 0.274 = 0.30510.
+    ' UF = 0.16768 * 1.067 + (0.6282 - 0.16768) * 0.274 = 0.30510, also with heights five spaces
+    ' apart; a missing file is an error.
     <Fact>
     Public Sub CalcCoefUF()
-        File.WriteAllText(arquivo, String.Concat(Enumerable.Repeat("[TESTE]" & vbLf, 10)) & String.Join(vbLf, "TILT=NONE", "1 1000 1 9 1 1 2 0 0 0", "1 1 100", "5 15 25 35 45 55 65 75 85", "0", "100 100 100 100 100 100 100 100 100"))
-        Assert.Equal(0.3051, New UF(arquivo, 1, 70, 50, 20).CalcCoefUF(), 4)
+        For Each alturas In {"5 15 25 35 45 55 65 75 85", "5     15 25 35 45 55 65 75 85"}
+            File.WriteAllText(arquivo, String.Concat(Enumerable.Repeat("[TESTE]" & vbLf, 10)) & String.Join(vbLf, "TILT=NONE", "1 1000 1 9 1 1 2 0 0 0", "1 1 100", alturas, "0", "100 100 100 100 100 100 100 100 100"))
+            Assert.Equal(0.3051, New UF(arquivo, 1, 70, 50, 20).CalcCoefUF(), 4)
+        Next
         Assert.Equal(0, New UF(arquivo, 1, 80, 50, 20).CalcCoefUF())
+        Assert.Throws(Of FileNotFoundException)(Function() New UF(arquivo & ".nao", 1, 70, 50, 20).CalcCoefUF())
     End Sub
 
 End Class

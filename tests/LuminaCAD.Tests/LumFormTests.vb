@@ -118,7 +118,7 @@ Public Class LumFormTests
         janela.TbCol.Text = "4"
         janela.Button1.PerformClick()
         Dim inserir = Le("inserir.cfg")
-        Assert.Equal({"OK", "L1", "teste.ies", "0.6", "1.2", "3"}, inserir.Take(6).ToArray())
+        Assert.Equal({"OK", "L1", "teste.ies", "1.2", "0.6", "3"}, inserir.Take(6).ToArray())
         Assert.Equal("A01", inserir(9))
         Assert.Equal({"CANCEL", "2", "4"}, Le("resposta.cfg").Take(3).ToArray())
         Assert.Equal({"0"}, Le("cancel.cfg"))
