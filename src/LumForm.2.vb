@@ -34,18 +34,21 @@ Partial Public Class LumForm
 
         ' Only the first 1000 lines of lums.cfg are read. Later lines are ignored for the
         ' duplicate check.
-        For i = 1 To 1000
-            If (Not ts.atendofstream) Then
-                tmp = ts.readLine
-                x(i) = tmp.Split(";")(0)
-                ' A line without a ";" makes index 1 fail, and the click stops with an error.
-                y(i) = tmp.Split(";")(1)
-            Else
-                x(i) = ""
-                y(i) = ""
-            End If
-        Next
-        ts.Close()
+        Try
+            For i = 1 To 1000
+                If (Not ts.atendofstream) Then
+                    tmp = ts.readLine
+                    x(i) = tmp.Split(";")(0)
+                    ' A line without a ";" makes index 1 fail, and the click stops with an error.
+                    y(i) = tmp.Split(";")(1)
+                Else
+                    x(i) = ""
+                    y(i) = ""
+                End If
+            Next
+        Finally
+            ts.Close()
+        End Try
 
         SubString = CbCod.Text
 

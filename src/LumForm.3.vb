@@ -23,19 +23,22 @@ Partial Public Class LumForm
         baseLum(0) = ""
         codLum(0) = ""
         'le o codigo no arquivo e faz o split, armazenando o cod da lum e o cod do base
-        For icodbase = 1 To 1000
-            If Not fileOpen.atendofstream Then
-                x = fileOpen.readLine()
-                ' Each line must hold "base;code"; a line without ";" makes Split return one
-                ' element, and index (1) then throws.
-                baseLum(icodbase) = x.Split(";")(0)
-                codLum(icodbase) = x.Split(";")(1)
-            Else
-                baseLum(icodbase) = ""
-                codLum(icodbase) = ""
-            End If
-        Next
-        fileOpen.Close()
+        Try
+            For icodbase = 1 To 1000
+                If Not fileOpen.atendofstream Then
+                    x = fileOpen.readLine()
+                    ' Each line must hold "base;code"; a line without ";" makes Split return one
+                    ' element, and index (1) then throws.
+                    baseLum(icodbase) = x.Split(";")(0)
+                    codLum(icodbase) = x.Split(";")(1)
+                Else
+                    baseLum(icodbase) = ""
+                    codLum(icodbase) = ""
+                End If
+            Next
+        Finally
+            fileOpen.Close()
+        End Try
         ' verifica se o cod já foi utilizado, ou seja, o cod já está no arquivo...
         codbase = CbCod.Text
         If codbase <> "" Then

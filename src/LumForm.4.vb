@@ -36,18 +36,21 @@ Partial Public Class LumForm
         d(0) = ""
         ' Only the first 1000 lines are read. Slots past the end of the file are filled with empty
         ' strings, and slot 0 is padding, so real entries start at index 1.
-        For i = 1 To 1000
-            If Not txtF.atendofstream Then
-                lin = txtF.readLine
-                t(i) = lin.Split(";")(0)
-                ' Every line must hold a ";"; a line without one makes the index 1 lookup throw.
-                d(i) = lin.Split(";")(1)
-            Else
-                t(i) = ""
-                d(i) = ""
-            End If
-        Next
-        txtF.Close()
+        Try
+            For i = 1 To 1000
+                If Not txtF.atendofstream Then
+                    lin = txtF.readLine
+                    t(i) = lin.Split(";")(0)
+                    ' Every line must hold a ";"; a line without one makes the index 1 lookup throw.
+                    d(i) = lin.Split(";")(1)
+                Else
+                    t(i) = ""
+                    d(i) = ""
+                End If
+            Next
+        Finally
+            txtF.Close()
+        End Try
         ' Cell 1 holds the catalogue code looked up in lums.cfg.
         cod = DgLumResult.CurrentRow.Cells(1).Value
 
@@ -141,6 +144,7 @@ Partial Public Class LumForm
             CbGarantia.Enabled = True
         End If
 
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = Nothing
 
         If File.Exists(strFileName) Then
@@ -283,6 +287,8 @@ Partial Public Class LumForm
         ' The starting value is twice the requirement so that the loop body runs at least once.
         estado = IluminanciaReq * 2
 
+        ' A candidate is taken when it exceeds the requirement with fewer luminaires than the
+        ' layout taken last, or than this first guess.
         totLums = qtEsp1 * qtCom1
 
         ' Each call overwrites estado, so this test only sees the last candidate in the pass,
@@ -301,7 +307,7 @@ Partial Public Class LumForm
             iE1 = parts(1)
             iE11 = parts(2)
 
-            If estado > IluminanciaReq And totLums < qtEsp * qtCom Then
+            If estado > IluminanciaReq And qtEsp2 * qtCom2 < totLums Then
 
                 Iinferior = estado
                 iD1 = iE1
@@ -325,7 +331,7 @@ Partial Public Class LumForm
             iE1 = parts(1)
             iE11 = parts(2)
 
-            If estado > IluminanciaReq And totLums < qtEsp * qtCom Then
+            If estado > IluminanciaReq And qtEsp2 * qtCom2 < totLums Then
 
                 Iinferior = estado
                 iD1 = iE1
@@ -349,7 +355,7 @@ Partial Public Class LumForm
             iE1 = parts(1)
             iE11 = parts(2)
 
-            If estado > IluminanciaReq And totLums < qtEsp * qtCom Then
+            If estado > IluminanciaReq And qtEsp2 * qtCom2 < totLums Then
 
                 Iinferior = estado
                 iD1 = iE1
@@ -373,7 +379,7 @@ Partial Public Class LumForm
             iE1 = parts(1)
             iE11 = parts(2)
 
-            If estado > IluminanciaReq And totLums < qtEsp * qtCom Then
+            If estado > IluminanciaReq And qtEsp2 * qtCom2 < totLums Then
 
                 Iinferior = estado
                 iD1 = iE1

@@ -83,8 +83,8 @@ Public Class LumFormTests
     End Sub
 
     ' A 10 x 5 room, luminaires 3 - 0.8 - 0.2 = 2 above the work plane, factor 0.8 * 1, for 300 lx:
-    ' the layout found has fewer luminaires than the 10 x 10 typed, and its Em, worked out again
-    ' through Iluminancia, is the one shown and meets the 300 lx.
+    ' of the layouts tried that meet it (4 x 7, 3 x 5, 2 x 6 and others) the one with fewest
+    ' luminaires is found, and its Em, worked out again through Iluminancia, is the one shown.
     <Fact>
     Public Sub CalcularQuantidadeParaAIluminancia()
         Seleciona(0)
@@ -100,7 +100,7 @@ Public Class LumFormTests
         janela.TbCol.Text = "10"
         janela.BtCalcQt.PerformClick()
         Dim linhas = CInt(janela.TbLin.Text), colunas = CInt(janela.TbCol.Text)
-        Assert.True(linhas * colunas < 100)
+        Assert.Equal({2, 6}, {linhas, colunas})
         Dim em = New Iluminancia(10, 5, 2, linhas, colunas, Path.Combine(pasta, "IES", "teste.ies"), 0.8, False).CalcE()
         Assert.True(em > 300)
         Assert.Equal("Em=" & Math.Round(em), janela.LbEm.Text)
