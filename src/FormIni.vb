@@ -60,10 +60,10 @@ Public Class FormIni
 
             ' The file is overwritten each run, and the value is written in the current culture's
             ' number format.
-            Using RespPtsAchadosta As New StreamWriter(My.Application.Info.DirectoryPath & "\RespostaCalcPonto.txt", False, System.Text.Encoding.Default)
-                RespPtsAchadosta.Write(dirDIVIDEpeloNumeroPontos)
-                RespPtsAchadosta.WriteLine()
-                RespPtsAchadosta.Close()
+            Using RespostaCalcPonto As New StreamWriter(My.Application.Info.DirectoryPath & "\RespostaCalcPonto.txt", False, System.Text.Encoding.Default)
+                RespostaCalcPonto.Write(dirDIVIDEpeloNumeroPontos)
+                RespostaCalcPonto.WriteLine()
+                RespostaCalcPonto.Close()
             End Using
             ' The flags are written only after the result file is closed, so the result is already
             ' complete on disk when cancel.cfg becomes 0 and pause.cfg becomes 1.

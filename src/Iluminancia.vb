@@ -52,7 +52,7 @@ Public Class Iluminancia
         ' shorter than 0.5, Emin stays 999999 and Emedio comes out 0.
         Emin = 999999
         Emax = 0
-        Dim diaGg As Object = Nothing 'declaração do objeto diaGg que receberá o arquivo texto
+        Dim arqTexto As Object = Nothing 'declaração do objeto arqTexto que receberá o arquivo texto
         ' grava em arquivo texto se a opção FazTexto estiver ativa
         If FazTexto Then 'se a opção fazTexto for igual a True entao executar os comandos abaixo
             Dim fs As Object
@@ -62,7 +62,7 @@ Public Class Iluminancia
             ' Late-bound COM call; it needs Option Strict Off and fails if the
             ' Scripting.FileSystemObject class is not registered on the machine.
             fs = CreateObject("Scripting.FileSystemObject")
-            diaGg = fs.CreateTextFile(path1, True)
+            arqTexto = fs.CreateTextFile(path1, True)
         End If
         ' Points lie at the centres of unit cells: a width of 4 gives x = 0.5, 1.5, 2.5 and 3.5.
         ' These steps are exact in Double, which the equality tests with 0.5 below rely on.
@@ -87,10 +87,10 @@ Public Class Iluminancia
                         ' only angle CalcIntensidade looks up; AngLong is stored but does not
                         ' enter the lookup.
                         Dim IES1 As New IES(NomeArqIES, AngTrans, AngLong) 'criação do objeto "IES1" a partir do IES com os argumentos NomeArqIES, AngTrans e AngLong, passados por referência
-                        Dim Iluminancia = IES1.CalcIntensidade() 'criação e atribuição de um valor derivado da CalcIntensidade de IES1 ao objeto Iluminancia
+                        Dim Intensidade = IES1.CalcIntensidade() 'criação e atribuição de um valor derivado da CalcIntensidade de IES1 ao objeto Intensidade
                         ' Point-by-point horizontal illuminance, I × cos³β / h², scaled by Fator.
                         ' Example: I 1000, h 2, beta 0 and Fator 1 give 250.
-                        Dim E1 = Fator * Iluminancia * Math.Cos(beta) * Math.Cos(beta) * Math.Cos(beta) / (AltMont * AltMont) 'criação e atribuição do resultado da equação "Fator * Iluminancia * Math.Cos(beta) * Math.Cos(beta) * Math.Cos(beta) / (AltMont * AltMont)" ao objeto E1
+                        Dim E1 = Fator * Intensidade * Math.Cos(beta) * Math.Cos(beta) * Math.Cos(beta) / (AltMont * AltMont) 'criação e atribuição do resultado da equação "Fator * Intensidade * Math.Cos(beta) * Math.Cos(beta) * Math.Cos(beta) / (AltMont * AltMont)" ao objeto E1
                         E = E + E1 'atribuição da equação "E + E1" ao objeto E
                     Next 'parada da execução do laço de comando for da variável col
                 Next 'parada da execução do for para variável lin
@@ -106,7 +106,7 @@ Public Class Iluminancia
                     Etotal = Etotal + E 'incrementação do campo Etotal com o valor obtido com a equação "Etotal + E" 
                 End If 'parada da execução de bloco
                 ' grava em arquivo texto
-                If FazTexto Then diaGg.WriteLine(y.ToString + ";" + x.ToString + ";" + E.ToString) 'se o campo fazTexto for igual a True executar os comandos abaixo
+                If FazTexto Then arqTexto.WriteLine(y.ToString + ";" + x.ToString + ";" + E.ToString) 'se o campo fazTexto for igual a True executar os comandos abaixo
             Next 'parada da execução do laço de comando na escala de y
         Next 'parada da execução do laço de comando na escala de x
         'calcula E médio
@@ -116,7 +116,7 @@ Public Class Iluminancia
             Emedio = Etotal 'o valor de Etotal é atribuida ao campo Emedio
         End If 'parada de bloco
         ' grava em arquivo texto
-        If FazTexto Then diaGg.Close() 'se o fazTexto for igual a True, o seguinte comando é executado
+        If FazTexto Then arqTexto.Close() 'se o fazTexto for igual a True, o seguinte comando é executado
         ' conversão dos resultados para Double
         Emedio = CDbl(Emedio) 'tornar válido o resultado  do Emedio como valor flutuante
         Emin = CDbl(Emin) 'tornar válido o resultado  do Emin como valor flutuante

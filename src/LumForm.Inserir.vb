@@ -5,8 +5,8 @@ Partial Public Class LumForm
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click, Button1.Click
         ' Index 0 is set empty, and lines from the file go into 1 to 1000.
-        Dim x(1000) As String 'Ler Todos os arquivos já inseridos
-        Dim y(1000) As String
+        Dim baseLum(1000) As String 'Ler Todos os arquivos já inseridos
+        Dim codLum(1000) As String
         Dim fs As Object, f1 As Object, ts As Object
         Dim i As Integer
         Dim tmp As String
@@ -16,8 +16,8 @@ Partial Public Class LumForm
 
         Dim iInt, Pmax, L, W As Double
         Dim iIES As IES
-        Dim ies As String
-        Dim SubString As String
+        Dim arquivo As String
+        Dim codbase As String
         Dim Index As Integer
         Dim Cod2 As String
         Dim iIntParam As Double
@@ -29,8 +29,8 @@ Partial Public Class LumForm
         f1 = fs.GetFile(My.Application.Info.DirectoryPath & "\lums.cfg")
         ts = f1.OpenAsTextStream
         i = 1
-        x(0) = ""
-        y(0) = ""
+        baseLum(0) = ""
+        codLum(0) = ""
 
         ' Only the first 1000 lines of lums.cfg are read. Later lines are ignored for the
         ' duplicate check.
@@ -38,27 +38,27 @@ Partial Public Class LumForm
             For i = 1 To 1000
                 If (Not ts.atendofstream) Then
                     tmp = ts.readLine
-                    x(i) = tmp.Split(";")(0)
+                    baseLum(i) = tmp.Split(";")(0)
                     ' A line without a ";" makes index 1 fail, and the click stops with an error.
-                    y(i) = tmp.Split(";")(1)
+                    codLum(i) = tmp.Split(";")(1)
                 Else
-                    x(i) = ""
-                    y(i) = ""
+                    baseLum(i) = ""
+                    codLum(i) = ""
                 End If
             Next
         Finally
             ts.Close()
         End Try
 
-        SubString = CbCod.Text
+        codbase = CbCod.Text
 
-        If (SubString <> "") Then
+        If (codbase <> "") Then
             ' Codes are the second field of each line and ids the first. An empty code is rejected
             ' above, so the empty padding entries never match. If a code repeats, IndexOf takes
             ' the first match.
-            If (y.Contains(SubString)) Then
-                Dim ww As Integer = Array.IndexOf(y, SubString)
-                Cod2 = x(ww)
+            If (codLum.Contains(codbase)) Then
+                Dim ww As Integer = Array.IndexOf(codLum, codbase)
+                Cod2 = baseLum(ww)
                 ' A code that already belongs to the selected luminaire's own id is allowed, so it
                 ' can be saved again without changing its code.
                 If (Cod2 <> DgLumResult.CurrentRow.Cells(1).Value) Then
@@ -81,12 +81,12 @@ Partial Public Class LumForm
 
         'Calcula a luminaria
 
-        ies = (My.Application.Info.DirectoryPath & "\IES\" & DgLumResult.CurrentRow.Cells(0).Value & ".ies")
+        arquivo = (My.Application.Info.DirectoryPath & "\IES\" & DgLumResult.CurrentRow.Cells(0).Value & ".ies")
         Dim xcomp, xlarg As Double
 
         xcomp = 0
         xlarg = 0
-        iIES = New IES(ies, xcomp, xlarg)
+        iIES = New IES(arquivo, xcomp, xlarg)
 
         iInt = iIES.CalcIntensidade()
 

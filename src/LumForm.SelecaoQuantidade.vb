@@ -11,8 +11,8 @@ Partial Public Class LumForm
     End Sub
 
     Sub carregaConteudo()
-        Dim t(1000) As String
-        Dim d(1000) As String
+        Dim baseLum(1000) As String
+        Dim codLum(1000) As String
 
         Dim cod As String
         Dim txtCfg As Object
@@ -32,20 +32,20 @@ Partial Public Class LumForm
         txtCfg = fso.GetFile(My.Application.Info.DirectoryPath & "\lums.cfg")
         txtF = txtCfg.OpenAsTextStream
         i = 1
-        t(0) = ""
-        d(0) = ""
+        baseLum(0) = ""
+        codLum(0) = ""
         ' Only the first 1000 lines are read. Slots past the end of the file are filled with empty
         ' strings, and slot 0 is padding, so real entries start at index 1.
         Try
             For i = 1 To 1000
                 If Not txtF.atendofstream Then
                     lin = txtF.readLine
-                    t(i) = lin.Split(";")(0)
+                    baseLum(i) = lin.Split(";")(0)
                     ' Every line must hold a ";"; a line without one makes the index 1 lookup throw.
-                    d(i) = lin.Split(";")(1)
+                    codLum(i) = lin.Split(";")(1)
                 Else
-                    t(i) = ""
-                    d(i) = ""
+                    baseLum(i) = ""
+                    codLum(i) = ""
                 End If
             Next
         Finally
@@ -54,10 +54,10 @@ Partial Public Class LumForm
         ' Cell 1 holds the catalogue code looked up in lums.cfg.
         cod = DgLumResult.CurrentRow.Cells(1).Value
 
-        If t.Contains(cod) Then
+        If baseLum.Contains(cod) Then
             ' If a code appears more than once, IndexOf returns the first line that has it.
-            valor = Array.IndexOf(t, cod)
-            lin = d(valor)
+            valor = Array.IndexOf(baseLum, cod)
+            lin = codLum(valor)
             CbCod.Text = lin
         Else
             CbCod.Text = ""
