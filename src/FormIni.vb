@@ -78,9 +78,7 @@ Public Class FormIni
 
             Dim arquivoPause As String
             arquivoPause = My.Application.Info.DirectoryPath & "\pause.cfg"
-            Dim FSO2 As Object
-            FSO2 = CreateObject("Scripting.FileSystemObject")
-            Dim Fc2 = FSO2.CreateTextFile(arquivoPause, True)
+            Dim Fc2 = FSO.CreateTextFile(arquivoPause, True)
             Fc2.WriteLine("1")
             Fc2.Close()
         End If
@@ -134,7 +132,7 @@ Public Class FormIni
 
                         ' Output line is name;X;value, with the value in the current culture's
                         ' number format.
-                        write.Write(nomePonto.ToString() & ";" & pontoX.ToString() & ";" & dirDIVIDEpeloNumeroPontos.ToString())
+                        write.Write(nomePonto & ";" & pontoX & ";" & dirDIVIDEpeloNumeroPontos.ToString())
                         write.WriteLine()
 
                     End Using
@@ -152,9 +150,7 @@ Public Class FormIni
 
             Dim arquivoPause As String
             arquivoPause = My.Application.Info.DirectoryPath & "\pause.cfg"
-            Dim FSO2 As Object
-            FSO2 = CreateObject("Scripting.FileSystemObject")
-            Dim Fc2 = FSO2.CreateTextFile(arquivoPause, True)
+            Dim Fc2 = FSO.CreateTextFile(arquivoPause, True)
             Fc2.WriteLine("1")
             Fc2.Close()
         End If
@@ -183,7 +179,6 @@ Public Class FormIni
             def = 0
 
             Dim comando2 As SqlCeCommand
-            Dim linhas As Integer
             Dim query As String
 
             query = "Select DESCRICAO FROM LUMINACAD where NOME=@nome"
@@ -224,9 +219,7 @@ Public Class FormIni
 
             Dim arquivoPause As String
             arquivoPause = My.Application.Info.DirectoryPath & "\pause.cfg"
-            Dim FSO2 As Object
-            FSO2 = CreateObject("Scripting.FileSystemObject")
-            Dim Fc2 = FSO2.CreateTextFile(arquivoPause, True)
+            Dim Fc2 = FSO.CreateTextFile(arquivoPause, True)
             Fc2.WriteLine("1")
             Fc2.Close()
 
@@ -254,7 +247,6 @@ Public Class FormIni
             def = 0
 
             Dim comando2 As SqlCeCommand
-            Dim linhas As Integer
             Dim query As String
 
             query = "Select FOTO FROM LUMINACAD where NOME=@nome"
@@ -294,9 +286,7 @@ Public Class FormIni
 
             Dim arquivoPause As String
             arquivoPause = My.Application.Info.DirectoryPath & "\pause.cfg"
-            Dim FSO2 As Object
-            FSO2 = CreateObject("Scripting.FileSystemObject")
-            Dim Fc2 = FSO2.CreateTextFile(arquivoPause, True)
+            Dim Fc2 = FSO.CreateTextFile(arquivoPause, True)
             Fc2.WriteLine("1")
             Fc2.Close()
 
@@ -319,7 +309,6 @@ Public Class FormIni
             def = 0
 
             Dim comando2 As SqlCeCommand
-            Dim linhas As Integer
             Dim query As String
 
             query = "Select NOME, IES FROM LUMINACAD"
@@ -365,9 +354,7 @@ Public Class FormIni
 
             Dim arquivoPause As String
             arquivoPause = My.Application.Info.DirectoryPath & "\pause.cfg"
-            Dim FSO2 As Object
-            FSO2 = CreateObject("Scripting.FileSystemObject")
-            Dim Fc2 = FSO2.CreateTextFile(arquivoPause, True)
+            Dim Fc2 = FSO.CreateTextFile(arquivoPause, True)
             Fc2.WriteLine("1")
             Fc2.Close()
 

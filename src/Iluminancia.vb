@@ -34,8 +34,6 @@ Public Class Iluminancia
     ''' point, so the cost is points × Linhas × Colunas file reads.
     ''' </summary>
     Public Function CalcE() As Double 'declaração do Método CalcE
-        Dim F As Double 'declaração da variável F (tipo double)
-        Dim L As Double 'declaração da variável L (tipo Double)
         Dim C As Double 'declaração da variável C (tipo Double)
         Dim conta1 As Integer 'declaração da variável conta1 (tipo integer)
         Dim diaG As Double 'declaração da variável diaG (tipo double)
@@ -73,8 +71,6 @@ Public Class Iluminancia
                 For lin = 1 To nlinhas Step 1 'para cada "lin" de 1 até nlinhas execute na condição ter um degrau (step) de um
                     For col = 1 To ncolunas Step 1 'para cada "col" de 1 até ncolunas execute na condição ter um degrau (step) de um
                         ' calculo do dia e deslocamento na posicao do luminaria
-                        L = 2 * diaG 'atribuição do resultado da multiplicação entre 2 e o diaG para o objeto L
-                        F = 2 * C 'atribuição do resultado da multiplicação entre 2 e o C para o objeto F
                         Dim U = diaG + (col - 1) * 2 * diaG 'criação e definição do objeto U que receberá o resultado da equação "diaG + (col - 1) * 2 * diaG"
                         Dim V = C + (lin - 1) * 2 * C 'criação e definição do objeto V que receberá o resultado da equação "C + (lin - 1) * 2 * C"
                         Dim r = Math.Sqrt((V - x) ^ 2 + (U - y) ^ 2) 'criação e definição do objeto r que recebera o resultado da equação "Math.Sqrt((V - x) ^ 2 + (U - y) ^ 2)"
@@ -117,10 +113,6 @@ Public Class Iluminancia
         End If 'parada de bloco
         ' grava em arquivo texto
         If FazTexto Then arqTexto.Close() 'se o fazTexto for igual a True, o seguinte comando é executado
-        ' conversão dos resultados para Double
-        Emedio = CDbl(Emedio) 'tornar válido o resultado  do Emedio como valor flutuante
-        Emin = CDbl(Emin) 'tornar válido o resultado  do Emin como valor flutuante
-        Emax = CDbl(Emax) 'tornar válido o resultado  do Emax como valor flutuante
         Return Emedio 'retorna o valor da variável Emedio
     End Function 'fechamento do método CalcE
 End Class

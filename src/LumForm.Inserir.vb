@@ -10,17 +10,13 @@ Partial Public Class LumForm
         Dim fs As Object, f1 As Object, ts As Object
         Dim i As Integer
         Dim tmp As String
-        Dim A, b, c, d As Object
-        Dim iCod As String
+        Dim A As Object
         Dim Pd, planotrab, AltSusp, Llfparc, reflcoef As Double 'dados ./lums.cfg"
 
-        Dim iInt, Pmax, L, W As Double
         Dim iIES As IES
         Dim arquivo As String
         Dim codbase As String
-        Dim Index As Integer
         Dim Cod2 As String
-        Dim iIntParam As Double
 
         'Carrega dados do banco de dados para o arquivo ".\inserir.cfg"
         'Verificando se já existe código inserido com este código
@@ -82,13 +78,9 @@ Partial Public Class LumForm
         'Calcula a luminaria
 
         arquivo = (My.Application.Info.DirectoryPath & "\IES\" & DgLumResult.CurrentRow.Cells(0).Value & ".ies")
-        Dim xcomp, xlarg As Double
+        iIES = New IES(arquivo, 0, 0)
 
-        xcomp = 0
-        xlarg = 0
-        iIES = New IES(arquivo, xcomp, xlarg)
-
-        iInt = iIES.CalcIntensidade()
+        iIES.CalcIntensidade()
 
         'Coloca linha com descricao do arquivo a ser inserido
         A = (My.Application.Info.DirectoryPath & "\inserir.cfg")

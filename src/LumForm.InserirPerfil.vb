@@ -67,7 +67,7 @@ Partial Public Class LumForm
         reflCoef = Val(TbReflCoef.Text.Replace(",", "."))
         arquivo = My.Application.Info.DirectoryPath & "\IES\" & DgLumResult.CurrentRow.Cells.Item(0).Value & ".ies"
         Obj = New IES(arquivo, 0, 0)
-        Dim Intensidade = Obj.CalcIntensidade()
+        Obj.CalcIntensidade()
 
         ''grava os valores no arquivo inserirPerfil.cfg
         fArq = My.Application.Info.DirectoryPath & "\inserirPerfil.cfg"

@@ -202,8 +202,6 @@ Partial Public Class LumForm
         Dim hCol As Double
         Dim alt As Double
 
-        Dim compLin As Double
-        Dim larLin As Double
         Dim libEsp As Double
         Dim pdEficiencia As Double
         Dim lumFluxo As Double
@@ -247,18 +245,12 @@ Partial Public Class LumForm
         ' Cell 0 names the .ies photometric file in the IES folder.
         arquivo = My.Application.Info.DirectoryPath & "\IES\" & DgLumResult.CurrentRow.Cells(0).Value & ".ies"
 
-        Dim angH As Double = 0
-        Dim angV As Double = 0
-
-        objIes = New IES(arquivo, angH, angV)
+        objIes = New IES(arquivo, 0, 0)
 
         lumFluxo = objIes.CalcIntensidade()
 
         qtEsp = CInt(Val(TbLin.Text))
         qtCom = CInt(Val(TbCol.Text))
-
-        compLin = compr / qtCom
-        larLin = larg / qtEsp
 
         libEsp = Val(TbLlf.Text.Replace(",", "."))
         pdEficiencia = Val(TbReflCoef.Text.Replace(",", "."))

@@ -68,7 +68,7 @@ Public Class UF
     Function CalcCoefUF() As Double
         'CONSTANTES DA FORMULA DE KULLER
         Dim psi1 As Double, psi2 As Double, psi3 As Double, psi4 As Double
-        Dim a1 As Double, a2 As Double, a3 As Double, a4 As Double, cr_usado As Double
+        Dim a1 As Double, a2 As Double, a3 As Double
         'CONSTANTES DA FORMULA DE KULLER
 
         'VALORES COM BASE NO ARQUIVO
@@ -77,11 +77,8 @@ Public Class UF
 
         'OUTRAS VARIAVEIS DA FORMULA 
         Dim uc As Integer = 0
-        Dim kk As Integer, i As Integer, itens As Integer
-        Dim linhaAltRef As String, linhaFluxo As String, linhaEfici As String
-        Dim altList As Double, fluxoLumList As Double, eficList As Double
-        Dim cr As Double, cr__fluxolum As Double, cr__eficincia As Double
-        Dim fluxoLum As Double
+        Dim kk As Integer
+        Dim linhaAltRef As String, linhaFluxo As String
 
         Dim carregaArquivo As New List(Of String)
         Dim listaAltRef As New List(Of Double)
@@ -90,14 +87,13 @@ Public Class UF
         'OUTRAS VARIAVEIS DA FORMULA
 
         'VALORES SOMENTE PARA TESTE
-        Dim resposta As Double, fatorUtil As Double
+        Dim resposta As Double
         Dim area As Double, wm2 As Double
         Dim cmp As Double, fluxoArte As Double
-        Dim LuminosidadeTotalTeto, LuminosidadeTotalParede, LuminosidadeTotalMesa
         'VALORES SOMENTE PARA TESTE
 
         'COEFICIENTE PARA CÁLCULO DO FLUXO
-        Dim ce As Double, ct As Double, cp As Double, cl As Double, csm As Double
+        Dim cp As Double
         'COEFICIENTE PARA CÁLCULO DO FLUXO
 
         'BUSCANDO CONSTANTES DA FORMULA DE KULLER
@@ -309,7 +305,6 @@ Public Class UF
             'CONFIRMANDO QUE O ARQUIVO FOI CARREGADO 
 
             'PASSANDO AS CRS ENCONTRADAS PARA UMA VARIAVEL
-            Dim itemCal As Integer
 
             'BUSCA OS VALORES PARA O CALCULO DO FLUXO
 
