@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 
 ''' <summary>
-''' The calculations the jobs rest on: IES.CalcIntensidade, Iluminancia.CalcE and UF.CalcCoefUF.
+''' The calculations the batch modes and the dialog rest on: IES.CalcIntensidade, Iluminancia.CalcE and UF.CalcCoefUF.
 ''' </summary>
 Public Class CalculoTests
 
